@@ -90,6 +90,39 @@ Partial Public Class OESQTUpdt
         Return Replace(Replace(mValue, "\", "\\"), "'", "''")
     End Function
 
+    Private Sub OESQTUpdt_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim mTabl As DataTable
+        ' The menu opens the screen on a voucher type (SQT) in the user's branch.
+        vochtype.Text = sHelpCurrValu
+        brancode.Text = sBranCode
+        mCurrDate = Today
+        ' With no rights row for this user and screen, the user has no rights here.
+        mTabl = getdata(dsnCompType, dsnCompStr, "select * from usrights where userid=@p0 and formname=@p1", sUserId, Me.Name)
+        If mTabl.Rows.Count >= 1 Then
+            AlowAdd = mTabl.Rows(0).Item("alowadd") > 0
+            AlowEdt = mTabl.Rows(0).Item("alowedt") > 0
+            AlowDel = mTabl.Rows(0).Item("alowdel") > 0
+            AlowPrnt = mTabl.Rows(0).Item("alowprnt") > 0
+        End If
+        ' The branch's salespersons: the name shows, and SelectedValue gives spercode.
+        sperdesc.DisplayMember = "acctdesc"
+        sperdesc.ValueMember = "acctcode"
+        sperdesc.DataSource = getdata(dsnCompType, dsnCompStr, "select acctcode,acctdesc from glaccts" & sYearTag & " where brancode=@p0 and issalesp=1 order by acctdesc", Val(sBranCode))
+        InitReco()
+    End Sub
+
+    ''' <summary>
+    ''' In browse mode (AddMode 0) CurRec becomes 1 when glmast holds the voucher on screen and 0
+    ''' otherwise; in add mode it stays as the caller set it. Then the form is refreshed.
+    ''' </summary>
+    Private Sub InitReco()
+        If AddMode = VariantType.Empty Then
+            CurRec = IIf(getdata(dsnCompType, dsnCompStr, "select vochno from glmast" & sYearTag & " where vochtype=@p0 and vochno=@p1 and brancode=@p2", vochtype.Text, vochno.Text, Val(brancode.Text)).Rows.Count >= 1, VariantType.Null, VariantType.Empty)
+        End If
+        RefrForm()
+        ActiForm()
+    End Sub
+
     Private Sub RefrForm()
         Dim mTabl As DataTable
         ' Fields are cleared when browsing (AddMode 0) or when starting a new quote (AddMode 1
@@ -311,7 +344,7 @@ Partial Public Class OESQTUpdt
 
     End Sub
 
-    Private Sub cmdNew_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdNew.Click
         TabControl1.SelectedTab = TabPage1
         If AddMode = VariantType.Empty Then
             ' AddMode 1 with CurRec 0 is the exact combination RefrForm treats as a new quote to
@@ -322,7 +355,7 @@ Partial Public Class OESQTUpdt
         End If
     End Sub
 
-    Private Sub cmdEdt_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdEdt_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdEdt.Click
         TabControl1.SelectedTab = TabPage1
         If AddMode = VariantType.Empty Then
             ' CurRec is left unchanged, so RefrForm keeps the loaded values for editing.
@@ -331,7 +364,7 @@ Partial Public Class OESQTUpdt
         Call ActiForm()
     End Sub
 
-    Private Sub cmdDel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdDel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDel.Click
         TabControl1.SelectedTab = TabPage1
         Dim vdate As Date, Msg
         If AddMode = VariantType.Empty Then

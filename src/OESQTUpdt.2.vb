@@ -3,7 +3,7 @@ Partial Public Class OESQTUpdt
 
     Dim mtranno As Integer
 
-    Private Sub cmdsav_Click(sender As Object, e As EventArgs)
+    Private Sub cmdsav_Click(sender As Object, e As EventArgs) Handles cmdSav.Click
 
         Dim rs_Acct As DataTable
         Dim mAccode As String
@@ -61,14 +61,14 @@ Partial Public Class OESQTUpdt
             vochno.Text = ChckGLVno(vochdate.Value, vochtype.Text, brancode.Text)
         End If
 
-        mQuery = "brancode=" & Val(brancode.Text) & " and  vochtype='" + SqlText(Trim(vochtype.Text)) + "' "
-        mQuery = mQuery + "and vochno='" + SqlText(Trim(vochno.Text)) + "' "
+        mQuery = "brancode=" & Val(brancode.Text) & " and  vochtype='" + SqlStr(Trim(vochtype.Text)) + "' "
+        mQuery = mQuery + "and vochno='" + SqlStr(Trim(vochno.Text)) + "' "
         If check_tranexist(dsnCompType, dsnCompStr, "glmast", mQuery) Then
         Else
             mQuery = "Insert Into glmast(brancode,vochtype,vochno,"
             mQuery = mQuery + "iscancel,cancuser,cancdate,entruser,entrdate) "
-            mQuery = mQuery & "Values(" & Val(brancode.Text) & ",'" + SqlText(vochtype.Text) + "',"
-            mQuery = mQuery & "'" + SqlText(Trim(vochno.Text)) + "',"
+            mQuery = mQuery & "Values(" & Val(brancode.Text) & ",'" + SqlStr(vochtype.Text) + "',"
+            mQuery = mQuery & "'" + SqlStr(Trim(vochno.Text)) + "',"
             mQuery = mQuery & "0,'','','" & sUserId & "','" & Format(Now, "yyyyMMdd hh:mm") & "'"
             mQuery = mQuery & ")"
             mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery) 'Inserting into glmast
@@ -89,8 +89,8 @@ Partial Public Class OESQTUpdt
             mQuery = mQuery & "prtyname='" & Trim(Replace(prtyname.Text, "'", "")) & "',"
             mQuery = mQuery & "address='" & Trim(Replace(address.Text, "'", "")) & "',"
             mQuery = mQuery & "telno='" & Trim(Replace(telno.Text, "'", "")) & "',"
-            mQuery = mQuery & "spercode='" & SqlText(spercode.Text) & "',"
-            mQuery = mQuery & "sperdesc='" & SqlText(sperdesc.Text) & "',"
+            mQuery = mQuery & "spercode='" & SqlStr(spercode.Text) & "',"
+            mQuery = mQuery & "sperdesc='" & SqlStr(sperdesc.Text) & "',"
             mQuery = mQuery & "cartamnt=" & Val(cartamnt.Text) & ","
             mQuery = mQuery & "invdisca=" & Val(invdisca.Text) & ","
             mQuery = mQuery & "invdiscp=" & Val(invdiscp.Text) & ","
@@ -100,7 +100,7 @@ Partial Public Class OESQTUpdt
             mQuery = mQuery & "iscancel=0,cancuser='',cancdate=null,"
             mQuery = mQuery & "updtuser='" & sUserId & "',"
             mQuery = mQuery & "updtdate='" & Format(Now, "yyyy/MM/dd hh:mm") & "' "
-            mQuery = mQuery & "where vochtype='" & SqlText(vochtype.Text) & "' and vochno='" & SqlText(vochno.Text) & "' and brancode=" & Val(brancode.Text) & " "
+            mQuery = mQuery & "where vochtype='" & SqlStr(vochtype.Text) & "' and vochno='" & SqlStr(vochno.Text) & "' and brancode=" & Val(brancode.Text) & " "
             mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
             If Len(Trim(mErrMessage)) > 0 Then
                 MsgBox(mErrMessage)
@@ -109,7 +109,7 @@ Partial Public Class OESQTUpdt
         End If
 
         If Len(Trim(mErrMessage)) <= 0 Then
-            mQuery = "update ictran" & sYearTag & " set iscancel=1 Where vochtype='" & SqlText(vochtype.Text) & "' and vochno='" & SqlText(vochno.Text) & "' and brancode=" & Val(brancode.Text) & " "
+            mQuery = "update ictran" & sYearTag & " set iscancel=1 Where vochtype='" & SqlStr(vochtype.Text) & "' and vochno='" & SqlStr(vochno.Text) & "' and brancode=" & Val(brancode.Text) & " "
             mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
             If Len(Trim(mErrMessage)) > 0 Then
                 MsgBox(mErrMessage)
@@ -133,7 +133,7 @@ Partial Public Class OESQTUpdt
                     mTranQuery = mTranQuery & "discpct,discamnt,staxpct,staxamnt,netamnt,"
                     mTranQuery = mTranQuery & "invdiscp,invdisca,"
                     mTranQuery = mTranQuery & "iscancel) "
-                    mTranQuery = mTranQuery & "Values(" & Val(brancode.Text) & ",'" & SqlText(vochtype.Text) & "','" & SqlText(vochno.Text) & "',"
+                    mTranQuery = mTranQuery & "Values(" & Val(brancode.Text) & ",'" & SqlStr(vochtype.Text) & "','" & SqlStr(vochno.Text) & "',"
                     mTranQuery = mTranQuery & mtranno & ","
                     mTranQuery = mTranQuery & "'" & Format(vochdate.Value, "yyyy/MM/dd").ToString & "',"
 
@@ -237,7 +237,7 @@ Partial Public Class OESQTUpdt
         End If
 
         If Len(Trim(mErrMessage)) <= 0 Then
-            mQuery = "Delete From ictran" & sYearTag & " Where iscancel=1 and vochtype='" & SqlText(vochtype.Text) & "' and vochno='" & SqlText(vochno.Text) & "' and brancode=" & Val(brancode.Text) & " "
+            mQuery = "Delete From ictran" & sYearTag & " Where iscancel=1 and vochtype='" & SqlStr(vochtype.Text) & "' and vochno='" & SqlStr(vochno.Text) & "' and brancode=" & Val(brancode.Text) & " "
             mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
             If Len(Trim(mErrMessage)) > 0 Then
                 MsgBox(mErrMessage)
@@ -260,12 +260,12 @@ Partial Public Class OESQTUpdt
 
     End Sub
 
-    Private Sub cmdrev_Click(sender As Object, e As EventArgs)
+    Private Sub cmdrev_Click(sender As Object, e As EventArgs) Handles cmdRev.Click
         CurRec = VariantType.Empty
         AddMode = VariantType.Empty
         InitReco()
     End Sub
-    Private Sub cmdFind_Click(sender As Object, e As EventArgs)
+    Private Sub cmdFind_Click(sender As Object, e As EventArgs) Handles cmdFind.Click
         Dim KeySel As String
         TabControl1.SelectedTab = TabPage1
         KeySel = ""
@@ -278,14 +278,14 @@ Partial Public Class OESQTUpdt
             InitReco()
         End If
     End Sub
-    Private Sub cmdPrev_Click(sender As Object, e As EventArgs)
+    Private Sub cmdPrev_Click(sender As Object, e As EventArgs) Handles cmdPrev.Click
         Dim rs_Find As DataTable
         Dim sVochCode As String
 
         TabControl1.SelectedTab = TabPage1
         sVochCode = ""
-        mQuery = "select max(vochno) as vochno From glmast" & sYearTag & " Where vochtype='" & SqlText(vochtype.Text) & "' and "
-        mQuery = mQuery + "vochno<'" + SqlText(vochno.Text) + "' and brancode=" & Val(brancode.Text) & " "
+        mQuery = "select max(vochno) as vochno From glmast" & sYearTag & " Where vochtype='" & SqlStr(vochtype.Text) & "' and "
+        mQuery = mQuery + "vochno<'" + SqlStr(vochno.Text) + "' and brancode=" & Val(brancode.Text) & " "
 
         If sSalesPers >= 1 Then
             If Len(Trim(sSperCode)) > 0 Then
@@ -307,14 +307,14 @@ Partial Public Class OESQTUpdt
             InitReco()
         End If
     End Sub
-    Private Sub cmdNext_Click(sender As Object, e As EventArgs)
+    Private Sub cmdNext_Click(sender As Object, e As EventArgs) Handles cmdNext.Click
         Dim rs_Find As DataTable
         Dim sVochCode As String
 
         TabControl1.SelectedTab = TabPage1
         sVochCode = ""
-        mQuery = "select min(vochno) as vochno From glmast" & sYearTag & " Where vochtype='" & SqlText(vochtype.Text) & "' and "
-        mQuery = mQuery + "vochno>'" + SqlText(vochno.Text) + "' and brancode=" & Val(brancode.Text) & " "
+        mQuery = "select min(vochno) as vochno From glmast" & sYearTag & " Where vochtype='" & SqlStr(vochtype.Text) & "' and "
+        mQuery = mQuery + "vochno>'" + SqlStr(vochno.Text) + "' and brancode=" & Val(brancode.Text) & " "
 
         If sSalesPers >= 1 Then
             If Len(Trim(sSperCode)) > 0 Then
@@ -337,7 +337,7 @@ Partial Public Class OESQTUpdt
         End If
     End Sub
 
-    Private Sub h_corrcode_Click(sender As Object, e As EventArgs)
+    Private Sub h_corrcode_Click(sender As Object, e As EventArgs) Handles h_corrcode.Click
         If AddMode < 1 Then Exit Sub
 
         corrcode.Text = HelpShow("acctcode", Me.Name, corrcode.Text, "acctcode", "")
@@ -345,7 +345,7 @@ Partial Public Class OESQTUpdt
 
     End Sub
 
-    Private Sub corrcode_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub corrcode_KeyDown(sender As Object, e As KeyEventArgs) Handles corrcode.KeyDown
         If AddMode < 1 Then Exit Sub
 
         If e.KeyCode = Keys.F2 Then

@@ -4,7 +4,7 @@ Partial Public Class OESQTUpdt
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents Panel4 As System.Windows.Forms.Panel
 
-    Private Sub corrcode_LostFocus(sender As Object, e As EventArgs)
+    Private Sub corrcode_LostFocus(sender As Object, e As EventArgs) Handles corrcode.LostFocus
         ' Lookups run only while AddMode is 1 or more; at 0 leaving the field does nothing.
         If AddMode >= 1 Then
             Dim b_dt As DataTable
@@ -34,7 +34,7 @@ Partial Public Class OESQTUpdt
         End If
     End Sub
 
-    Private Sub OEUpdtSLS_Resize(sender As Object, e As EventArgs)
+    Private Sub OEUpdtSLS_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         ' Errors from any one assignment are skipped, so the rest of the layout still runs.
         On Error Resume Next
         ' The tab control keeps a 5-pixel margin inside Panel2, and the grid keeps a 10-pixel
@@ -50,7 +50,7 @@ Partial Public Class OESQTUpdt
         On Error GoTo 0
     End Sub
 
-    Private Sub BAdd1_Click(sender As Object, e As EventArgs)
+    Private Sub BAdd1_Click(sender As Object, e As EventArgs) Handles BAdd1.Click
         ' Errors here are skipped and focus still returns to the grid.
         On Error Resume Next
         With DataGridView1
@@ -65,7 +65,7 @@ Partial Public Class OESQTUpdt
         DataGridView1.Focus()
     End Sub
 
-    Private Sub BDel1_Click(sender As Object, e As EventArgs)
+    Private Sub BDel1_Click(sender As Object, e As EventArgs) Handles BDel1.Click
         ' With no current row, the IsNewRow check raises an error that this skips, so an empty
         ' grid just falls through to the total refresh.
         On Error Resume Next
@@ -441,7 +441,7 @@ Partial Public Class OESQTUpdt
     ''' The clicked line's store and item are copied to the header fields for ShowStock. A click
     ''' with no current row, or a null cell, raises an error that is skipped.
     ''' </summary>
-    Private Sub DataGridView1_Click(sender As Object, e As EventArgs)
+    Private Sub DataGridView1_Click(sender As Object, e As EventArgs) Handles DataGridView1.Click
         On Error Resume Next
         If AddMode >= 1 Then
             Me.locacode.Text = DataGridView1.CurrentRow.Cells("locacode").Value
@@ -452,7 +452,7 @@ Partial Public Class OESQTUpdt
         On Error GoTo 0
     End Sub
 
-    Private Sub DataGridView1_DataError(sender As Object, e As DataGridViewDataErrorEventArgs)
+    Private Sub DataGridView1_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles DataGridView1.DataError
         ' Cancelling rejects a value that cannot be converted to the column type, and the user
         ' stays in the cell.
         e.Cancel = True

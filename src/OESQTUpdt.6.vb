@@ -7,7 +7,7 @@ Partial Public Class OESQTUpdt
     Friend WithEvents tnetamnt As System.Windows.Forms.TextBox
 
 #Region "GridTotal"
-        Private Sub DataGridView1_UserDeletedRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs)
+        Private Sub DataGridView1_UserDeletedRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles DataGridView1.UserDeletedRow
             RefrTotal()
         End Sub
         Private Sub RefrTotal()
@@ -84,14 +84,14 @@ Partial Public Class OESQTUpdt
 
 
 #End Region
-    Private Sub cmdPrnt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdPrnt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrnt.Click
         RefrPrnt(2)
     End Sub
-    Private Sub cmdPrvw_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdPrvw_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrvw.Click
         RefrPrnt(1)
     End Sub
 
-    Private Sub sperdesc_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub sperdesc_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sperdesc.SelectedIndexChanged
 
         ' The salesperson code follows the combo only while AddMode is 1 or more, so browsing a
         ' record never changes it.
@@ -99,10 +99,10 @@ Partial Public Class OESQTUpdt
             spercode.Text = sperdesc.SelectedValue
         End If
     End Sub
-    Private Sub ExitToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExitToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem2.Click
         Me.Close()
     End Sub
-    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
         Close()
     End Sub
     Private Sub ShowStock()
@@ -184,7 +184,7 @@ Partial Public Class OESQTUpdt
         End If
         '--
     End Sub
-    Private Sub cmdSwBranch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdSwBranch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSwBranch.Click
         Dim sval As String
 
         ' Switching branch is blocked while AddMode is above 0.
@@ -203,7 +203,7 @@ Partial Public Class OESQTUpdt
     End Sub
     Private Sub RefrFindItems_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
-    Private Sub cmdext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExt.Click
         Me.Close()
     End Sub
     Private Sub cmdprnt2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -276,22 +276,22 @@ Partial Public Class OESQTUpdt
     Private Sub corrcode_TextChanged(sender As System.Object, e As System.EventArgs)
 
     End Sub
-    Private Sub cartamnt_TextChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub cartamnt_TextChanged(sender As System.Object, e As System.EventArgs) Handles cartamnt.TextChanged
         ' Totals recompute only when AddMode is 1 or more. Below that, text changes to this box
         ' leave the totals as they are.
         If AddMode < 1 Then Exit Sub
         RefrTotal()
     End Sub
-    Private Sub invdiscp_TextChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub invdiscp_TextChanged(sender As System.Object, e As System.EventArgs) Handles invdiscp.TextChanged
         If AddMode < 1 Then Exit Sub
         RefrTotal()
     End Sub
-    Private Sub invdisca_TextChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub invdisca_TextChanged(sender As System.Object, e As System.EventArgs) Handles invdisca.TextChanged
         If AddMode < 1 Then Exit Sub
         RefrTotal()
     End Sub
 
-    Private Sub cmdCopy_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cmdCopy_Click(sender As System.Object, e As System.EventArgs) Handles cmdCopy.Click
         TabControl1.SelectedTab = TabPage1
         ' For a VariantType, Nothing is 0, so this runs only when not already adding, and Nothing
         ' + 1 sets AddMode to 1. This routine clears no field itself; only the number is replaced
@@ -302,7 +302,7 @@ Partial Public Class OESQTUpdt
         End If
         ActiForm()
     End Sub
-    Private Sub cmdViewUnInvoiced_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cmdViewUnInvoiced_Click(sender As System.Object, e As System.EventArgs) Handles cmdViewUnInvoiced.Click
         TabControl1.SelectedTab = TabPage1
         ' This is reset before the lookup opens, so a value left over from an earlier lookup
         ' cannot count as a pick from this one.

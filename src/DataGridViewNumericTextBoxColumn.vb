@@ -24,6 +24,15 @@ Public Class DataGridViewNumericTextBoxColumn
             MyBase.DetachEditingControl()
         End Sub
 
+        ''' <summary>
+        ''' What was typed becomes the column's type, as the grid does on .NET; Mono's grid would
+        ''' parse it to the type of the value the cell already holds.
+        ''' </summary>
+        Public Overrides Function ParseFormattedValue(ByVal formattedValue As Object, ByVal cellStyle As DataGridViewCellStyle, ByVal formattedValueTypeConverter As ComponentModel.TypeConverter, ByVal valueTypeConverter As ComponentModel.TypeConverter) As Object
+            If Trim(formattedValue) = "" Then Return cellStyle.DataSourceNullValue
+            Return ComponentModel.TypeDescriptor.GetConverter(OwningColumn.ValueType).ConvertFromString(formattedValue)
+        End Function
+
         Private Shared Sub EditingKeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
             Dim box As TextBox = sender
             Dim column As DataGridViewNumericTextBoxColumn = CType(sender, IDataGridViewEditingControl).EditingControlDataGridView.CurrentCell.OwningColumn

@@ -3,7 +3,7 @@ Partial Public Class OESQTUpdt
 
     Friend WithEvents unitwt As System.Windows.Forms.TextBox
 
-    Dim mlocacode_defa As Double
+    Dim mlocacode_defa As String
     Dim mlocadesc_defa As String
 
     Private Sub DataGridView1_CellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles DataGridView1.CellClick

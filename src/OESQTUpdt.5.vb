@@ -228,6 +228,7 @@ Partial Public Class OESQTUpdt
                             mqtyc = 0
                             mqtym = Math.Round(calcDiv(mqty, mpacksize), 3)
                             mqtyp = mqtym - Int(mqtym)
+                            mqtyp = Math.Round(mqtyp * mpacksize, 3)
                             mqtym = Int(mqtym)
                     End Select
                     ' CInt rounds to the nearest integer, with halves going to the even number; it

@@ -88,6 +88,11 @@ Friend Module Screen
         f.DataGridView1.EndEdit()
     End Sub
 
+    ''' <summary>Raises a control's event as the user's click or key would, through its On method.</summary>
+    Friend Sub Raise(ByVal target As Control, ByVal method As String, ByVal e As EventArgs)
+        target.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(target, {e})
+    End Sub
+
     ''' <summary>Add-Row, then the store, item and quantity typed into the new line.</summary>
     Friend Sub AddLine(ByVal f As OESQTUpdt, ByVal store As String, ByVal item As String, ByVal qty As String)
         f.BAdd1.PerformClick()

@@ -127,6 +127,16 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub Preview_WithNoDataSaysSo()
+        Using f = Screen.Open(Quote("26120001", "; update ictran set iscancel=1"))
+            f.cmdNext.PerformClick()
+            f.cmdPrvw.PerformClick()
+            Assert.Equal({"Data not exist for selected criteria"}, Messages)
+            Assert.Empty(Application.OpenForms.OfType(Of ShowReport))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Browse_ShowsASalespersonOnlyHisQuotations()
         sSalesPers = 1
         sSperCode = "S002"

@@ -1,11 +1,6 @@
 ''' <summary>One short test a job of JOBS.md, through the screen as the program joins it.</summary>
 Public Class JobTests
-    Public Sub New()
-        sUserId = "tester"
-        sUserType = "U"
-        sSalesPers = 0
-        sSperCode = ""
-    End Sub
+    Inherits ScreenTest
 
     <Fact>
     Public Sub Start_OpensInBrowseModeOnTheBranch()

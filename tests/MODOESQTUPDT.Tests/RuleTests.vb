@@ -1,11 +1,6 @@
 ''' <summary>The rules, branches and error paths the jobs rest on, each group once.</summary>
 Public Class RuleTests
-    Public Sub New()
-        sUserId = "tester"
-        sUserType = "U"
-        sSalesPers = 0
-        sSperCode = ""
-    End Sub
+    Inherits ScreenTest
 
     Private Shared Function Line(ByVal f As OESQTUpdt, ByVal row As Integer) As String
         With f.DataGridView1.Rows(row)

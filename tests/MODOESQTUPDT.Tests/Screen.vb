@@ -1,5 +1,15 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
+''' <summary>Each test starts as an ordinary user who is no salesperson.</summary>
+Public MustInherit Class ScreenTest
+    Protected Sub New()
+        sUserId = "tester"
+        sUserType = "U"
+        sSalesPers = 0
+        sSperCode = ""
+    End Sub
+End Class
+
 ''' <summary>
 ''' What each test starts from: the test database emptied and given the test's own rows, the
 ''' session globals set as the start sets them, and the screen opened as the menu opens it. Modal

@@ -122,6 +122,18 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub Rights_ComeFromTheUsersRowForTheScreen()
+        Using f = Screen.Open(Quote("26120001"), "update usrights set alowadd=0, alowdel=0")
+            f.cmdNext.PerformClick()
+            Assert.Equal({False, True, False, True}, {f.cmdNew.Enabled, f.cmdEdt.Enabled, f.cmdDel.Enabled, f.cmdPrnt.Enabled})
+        End Using
+        Using f = Screen.Open(Quote("26120001"), "update usrights set formname='OtherScreen'")
+            f.cmdNext.PerformClick()
+            Assert.Equal({False, False, False, False}, {f.cmdNew.Enabled, f.cmdEdt.Enabled, f.cmdDel.Enabled, f.cmdPrnt.Enabled})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Preview_WithNoDataSaysSo()
         Using f = Screen.Open(Quote("26120001", "; update ictran set iscancel=1"))
             f.cmdNext.PerformClick()

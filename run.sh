@@ -10,11 +10,11 @@ if ! mysqladmin -uroot status >/dev/null 2>&1; then
   service mariadb start >/dev/null
 fi
 if [ -z "${DISPLAY:-}" ]; then
-  export DISPLAY=:99
-  if [ ! -e /tmp/.X11-unix/X99 ]; then
-    Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 &
-    sleep 2
-  fi
+  # Xvfb picks a free display and names it once it takes connections.
+  exec 3< <(exec Xvfb -displayfd 1 -screen 0 1280x1024x24 2>/dev/null)
+  read -r -t 30 display <&3
+  export DISPLAY=:$display
+  echo "Xvfb on DISPLAY=:$display" >&2
 fi
 
 # Makes database $1 from the SQL files that follow, for the user erp (password erp).

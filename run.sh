@@ -12,6 +12,7 @@ fi
 if [ -z "${DISPLAY:-}" ]; then
   # Xvfb picks a free display and names it once it takes connections.
   exec 3< <(exec Xvfb -displayfd 1 -screen 0 1280x1024x24 2>/dev/null)
+  trap "kill $! 2>/dev/null" EXIT
   read -r -t 30 display <&3
   export DISPLAY=:$display
   echo "Xvfb on DISPLAY=:$display" >&2

@@ -34,7 +34,7 @@ case "${1:-}" in
   start)
     mysql -uroot -e "use erp" 2>/dev/null || make_db erp db/schema.sql db/sample.sql
     dotnet build src/MODOESQTUPDT.vbproj
-    exec mono src/bin/Debug/net48/MODOESQTUPDT.exe
+    mono src/bin/Debug/net48/MODOESQTUPDT.exe
     ;;
   *)
     echo "usage: bash run.sh test|start" >&2

@@ -12,7 +12,7 @@ insert into icloca (brancode, locacode, locadesc, iscancel, inactive) values
   (1, 2, 'Yard Store', 0, 0),
   (2, 3, 'City Store', 0, 0);
 
-insert into icunits values ('SQM', 'Square metre'), ('PCS', 'Pieces'), ('SET', 'Set'), ('BOX', 'Box');
+insert into icunits values ('SQM', 'SQM'), ('PCS', 'PCS'), ('SET', 'SET'), ('BOX', 'BOX');
 
 insert into icitembrands values (1, 'Stonecraft'), (2, 'AquaFit');
 

@@ -179,6 +179,11 @@ Public Class RuleTests
             f.DataGridView1.CurrentCell = f.DataGridView1.Rows(0).Cells("h_itemcode")
             Raise(f.DataGridView1, "OnCellClick", New DataGridViewCellEventArgs(f.DataGridView1.Columns("h_itemcode").Index, 0))
             Assert.Equal("Wall Tile", f.DataGridView1.Rows(0).Cells("itemdesc").Value)
+            Answer(PickRow("unitcode", "PCS"))
+            f.DataGridView1.CurrentCell = f.DataGridView1.Rows(0).Cells("pkngunit")
+            Raise(f.DataGridView1, "OnKeyDown", New KeyEventArgs(Keys.F2))
+            Edit(f, 0, "qty", "25")
+            Assert.Equal({"PCS", "0", "25"}, {f.DataGridView1.Rows(0).Cells("pkngunit").Value, CStr(f.DataGridView1.Rows(0).Cells("qtyc").Value), CStr(f.DataGridView1.Rows(0).Cells("qtyp").Value)})
             Edit(f, 0, "locacode", "3")
             Assert.Equal("Invalid Code, please enter a valid one!", f.txtMessage.Text)
         End Using

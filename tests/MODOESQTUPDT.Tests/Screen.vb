@@ -24,7 +24,7 @@ Friend Module Screen
         "insert into glaccts values (1,'C001','Acme Builders','12 Mall Road','111',null,1,0),(1,'C002','Blue Tiles','7 Canal Bank','222',null,2,0)," &
         "(1,'S001','Imran','Office','333',null,null,1),(1,'S002','Sara','Office','444',null,null,1),(2,'S003','Omar','City','555',null,null,1)",
         "insert into icloca values (1,1,'Main Store',0,0),(1,2,'Yard Store',0,0),(1,3,'Old Store',1,0),(2,4,'City Store',0,0)",
-        "insert into icunits values ('SQM','Square metre'),('PCS','Pieces'),('SET','Set'),('BOX','Box')",
+        "insert into icunits values ('SQM','SQM'),('PCS','PCS'),('SET','SET'),('BOX','BOX')",
         "insert into icitems (itemcode,itemdesc,pkngunit,packsize,wtpunit,saleprice,iscancel,inactive) values " &
         "(101,'Floor Tile','SQM',8,1.44,1250,0,0),(102,'Wall Tile','BOX',10,1.8,950,0,0),(201,'Basin Mixer','PCS',1,1,4500,0,0),(202,'Bath Set','SET',5,5,18000,0,0)",
         "insert into icitemrate values (101,1,'2000-01-01',1150,1150),(101,1,'2099-01-01',900,900)",

@@ -183,7 +183,7 @@ Public Class RuleTests
             f.DataGridView1.CurrentCell = f.DataGridView1.Rows(0).Cells("pkngunit")
             Raise(f.DataGridView1, "OnKeyDown", New KeyEventArgs(Keys.F2))
             Edit(f, 0, "qty", "25")
-            Assert.Equal({"PCS", "0", "25"}, {f.DataGridView1.Rows(0).Cells("pkngunit").Value, CStr(f.DataGridView1.Rows(0).Cells("qtyc").Value), CStr(f.DataGridView1.Rows(0).Cells("qtyp").Value)})
+            Assert.Equal({"PCS", "25=0+25"}, {f.DataGridView1.Rows(0).Cells("pkngunit").Value, Line(f, 0)})
             Edit(f, 0, "locacode", "3")
             Assert.Equal("Invalid Code, please enter a valid one!", f.txtMessage.Text)
         End Using

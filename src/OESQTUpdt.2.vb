@@ -63,9 +63,9 @@ Partial Public Class OESQTUpdt
 
         mQuery = "brancode=" & Val(brancode.Text) & " and  vochtype='" + SqlStr(Trim(vochtype.Text)) + "' "
         mQuery = mQuery + "and vochno='" + SqlStr(Trim(vochno.Text)) + "' "
-        If check_tranexist(dsnCompType, dsnCompStr, "glmast", mQuery) Then
+        If check_tranexist(dsnCompType, dsnCompStr, "glmast" & sYearTag, mQuery) Then
         Else
-            mQuery = "Insert Into glmast(brancode,vochtype,vochno,"
+            mQuery = "Insert Into glmast" & sYearTag & "(brancode,vochtype,vochno,"
             mQuery = mQuery + "iscancel,cancuser,cancdate,entruser,entrdate) "
             mQuery = mQuery & "Values(" & Val(brancode.Text) & ",'" + SqlStr(vochtype.Text) + "',"
             mQuery = mQuery & "'" + SqlStr(Trim(vochno.Text)) + "',"

@@ -78,6 +78,17 @@ Public Class JobTests
             Assert.Equal({50D, 100D}, {m("cartamnt"), m("invdisca")})
             Dim l As DataRow = Rows("select * from ictran where vochtype='SQT'").Rows(0)
             Assert.Equal({1D, 201D, 2D, 4500D, 9000D, 100D}, {CDec(l("locacode")), CDec(l("itemcode")), l("qty"), l("rate"), l("amount"), l("invdisca")})
+            ' Under a year's table suffix the header goes to that year's glmast too.
+            For Each t As String In {"glaccts", "glmast", "ictran", "icitems", "icloca"}
+                Run("drop table if exists " & t & "_y; create table " & t & "_y like " & t & "; insert into " & t & "_y select * from " & t)
+            Next
+            sYearTag = "_y"
+            f.cmdNew.PerformClick()
+            f.corrcode.Text = "C001"
+            AddLine(f, "1", "201", "1")
+            f.cmdSav.PerformClick()
+            Assert.Equal("Acme Builders", f.prtyname.Text)
+            Assert.Equal("C001", Rows("select corrcode from glmast_y where vochno='" & f.vochno.Text & "'").Rows(0)(0))
         End Using
     End Sub
 

@@ -25,11 +25,12 @@ Partial Public Class OESQTUpdt
                     prtyname.Text = IIf(IsDBNull(b_dt.Rows(0).Item("acctdesc")), "", b_dt.Rows(0).Item("acctdesc"))
                     address.Text = IIf(IsDBNull(b_dt.Rows(0).Item("address")), "", b_dt.Rows(0).Item("address"))
                     telno.Text = IIf(IsDBNull(b_dt.Rows(0).Item("telno")), "", b_dt.Rows(0).Item("telno"))
+                ElseIf ActiveControl IsNot h_corrcode And Not Disposing Then
+                    ' No match is refused, but not while the > lookup takes the focus or the
+                    ' screen closes.
+                    MsgBox("Invalid Code, Please re-enter correct one!")
+                    corrcode.Focus()
                 End If
-            ElseIf Len(Trim(corrcode.Text)) And AddMode >= 1 Then
-                MsgBox("Invalid Code, Please re-enter correct one!")
-                corrcode.Focus()
-
             End If
         End If
     End Sub

@@ -64,6 +64,10 @@ Public Class JobTests
         Using f = Screen.Open()
             f.cmdNew.PerformClick()
             Assert.Equal("**NEW**", f.vochno.Text)
+            f.corrcode.Text = "C009"
+            Raise(f.corrcode, "OnLostFocus", EventArgs.Empty)
+            Assert.Equal({"Invalid Code, Please re-enter correct one!"}, Messages)
+            f.corrcode.Text = ""
             Answer(PickRow("acctcode", "C002"))
             f.h_corrcode.PerformClick()
             f.sperdesc.SelectedValue = "S002"

@@ -400,8 +400,8 @@ Partial Public Class OESQTUpdt
                     mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
                 End If
 
-                ' This runs whether or not the updates above succeeded.
-                RemoveGLLink(brancode.Text, vochtype.Text, vochno.Text)
+                ' The links go only when all three updates succeeded.
+                If Len(Trim(mErrMessage)) <= 0 Then RemoveGLLink(brancode.Text, vochtype.Text, vochno.Text)
 
                 If Len(Trim(mErrMessage)) > 0 Then
                     misErrors = misErrors + 1

@@ -175,6 +175,15 @@ Public Class JobTests
             Assert.Equal(1, Rows("select * from gltran where vochno='26120001' and iscancel=1").Rows.Count)
             Assert.Equal(0, Rows("select * from gllink").Rows.Count)
         End Using
+        ' A cancellation that fails keeps the links.
+        Using f = Screen.Open(Quote("26120001"), "insert into gllink values (1,'SQT','26120001','SLO','5')", "rename table gltran to gltran_gone")
+            f.cmdNext.PerformClick()
+            Answer(Reply(DialogResult.Yes), Reply(DialogResult.OK))
+            f.cmdDel.PerformClick()
+            Run("rename table gltran_gone to gltran")
+            Assert.StartsWith("Cancellation Failed", Messages(1))
+            Assert.Equal(1, Rows("select * from gllink").Rows.Count)
+        End Using
     End Sub
 
     <Fact>

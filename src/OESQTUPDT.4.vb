@@ -129,9 +129,8 @@ Partial Public Class OESQTUpdt
 
                             ' Customer price list: rows for this item in the account's price
                             ' category (top 1 from glaccts, null category read as 0) effective on
-                            ' or before the voucher date. Sorted by batchrate descending, so the
-                            ' first row is the highest batchrate among them, not the newest
-                            ' effedate.
+                            ' or before the voucher date. Sorted by effedate descending, so the
+                            ' first row is the one in force.
                             mQuery = "select * from icitemrate a "
                             ' Here the item code goes in as quoted text with single quotes
                             ' doubled; the icitems lookup above passes it through Val as a number.
@@ -139,7 +138,7 @@ Partial Public Class OESQTUpdt
                             mQuery = mQuery & "and a.pcatecode in(select top 1 isnull(x.pcatecode,0) as pcatecode from glaccts x "
                             mQuery = mQuery & "where x.acctcode='" & Replace(Trim(corrcode.Text), "'", "''") & "') "
                             mQuery = mQuery & "and a.effedate<='" & Format(vochdate.Value, sDtQuery) & "' "
-                            mQuery = mQuery & "order by a.batchrate desc "
+                            mQuery = mQuery & "order by a.effedate desc "
                             dtd = getdata(dsnCompType, dsnCompStr, mQuery)
                             If dtd.Rows.Count <= 0 Then
                             Else

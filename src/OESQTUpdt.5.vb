@@ -129,13 +129,13 @@ Partial Public Class OESQTUpdt
                             If IsDBNull(da.Rows(0)("saleprice")) = False Then mbatchrate = Val(da.Rows(0)("saleprice"))
                             ' Customer price: the rate for this item under the price category of
                             ' account corrcode, effective on or before the voucher date. The
-                            ' highest batchrate row comes first.
+                            ' latest row comes first.
                             mQuery = "select * from icitemrate a "
                             mQuery = mQuery & "where a.itemcode='" & Replace(Trim(DataGridView1.CurrentRow.Cells("itemcode").Value), "'", "''") & "' "
                             mQuery = mQuery & "and a.pcatecode in(select top 1 isnull(x.pcatecode,0) as pcatecode from glaccts x "
                             mQuery = mQuery & "where x.acctcode='" & Replace(Trim(corrcode.Text), "'", "''") & "') "
                             mQuery = mQuery & "and a.effedate<='" & Format(vochdate.Value, sDtQuery) & "' "
-                            mQuery = mQuery & "order by a.batchrate desc "
+                            mQuery = mQuery & "order by a.effedate desc "
                             Dim dp As DataTable = getdata(dsnCompType, dsnCompStr, mQuery)
                             If dp.Rows.Count > 0 Then
                                 ' The customer rate replaces the fallback only when a row exists

@@ -40,7 +40,15 @@ Public Class RuleTests
             f.vochdate.Value = Today
             f.corrcode.Text = "C002"
             AddLine(f, "1", "101", "1")
-            Assert.Equal({1150.0, 1250.0, 1250.0}, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) Val(r.Cells("rate").Value)))
+            ' Of two rows in force the later one counts, typed or picked with >.
+            Run("insert into icitemrate values (101,1,'2020-01-01',1100,1100)")
+            f.corrcode.Text = "C001"
+            AddLine(f, "1", "101", "1")
+            f.BAdd1.PerformClick()
+            Answer(PickRow("itemcode", "101"))
+            f.DataGridView1.CurrentCell = f.DataGridView1.Rows(4).Cells("h_itemcode")
+            Raise(f.DataGridView1, "OnCellClick", New DataGridViewCellEventArgs(f.DataGridView1.Columns("h_itemcode").Index, 4))
+            Assert.Equal({1150.0, 1250.0, 1250.0, 1100.0, 1100.0}, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) Val(r.Cells("rate").Value)))
         End Using
     End Sub
 

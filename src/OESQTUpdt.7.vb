@@ -137,6 +137,9 @@ Partial Public Class OESQTUpdt
             strHTMLBuilder.Append(dtTable.Rows(I)("itemdesc"))
             strHTMLBuilder.Append(dtTable.Rows(I)("itembrand"))
             strHTMLBuilder.Append("</td>")
+            ' The Picture column's cell, so qty onward stay under their headings.
+            strHTMLBuilder.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
+            strHTMLBuilder.Append("</td>")
             strHTMLBuilder.Append("<td align='right' valign='top' style='border: solid 1px blue;'>")
             strHTMLBuilder.Append(dtTable.Rows(I)("qty"))
             strHTMLBuilder.Append("</td>")

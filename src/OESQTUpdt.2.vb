@@ -69,7 +69,7 @@ Partial Public Class OESQTUpdt
             mQuery = mQuery + "iscancel,cancuser,cancdate,entruser,entrdate) "
             mQuery = mQuery & "Values(" & Val(brancode.Text) & ",'" + SqlStr(vochtype.Text) + "',"
             mQuery = mQuery & "'" + SqlStr(Trim(vochno.Text)) + "',"
-            mQuery = mQuery & "0,'','','" & sUserId & "','" & Format(Now, "yyyyMMdd hh:mm") & "'"
+            mQuery = mQuery & "0,'','','" & sUserId & "','" & Format(Now, "yyyyMMdd HH:mm") & "'"
             mQuery = mQuery & ")"
             mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery) 'Inserting into glmast
             If Len(Trim(mErrMessage)) <= 0 Then
@@ -99,7 +99,7 @@ Partial Public Class OESQTUpdt
             mQuery = mQuery & "remarks='" & Trim(Replace(remarks.Text, "'", "")) & "',"
             mQuery = mQuery & "iscancel=0,cancuser='',cancdate=null,"
             mQuery = mQuery & "updtuser='" & sUserId & "',"
-            mQuery = mQuery & "updtdate='" & Format(Now, "yyyy/MM/dd hh:mm") & "' "
+            mQuery = mQuery & "updtdate='" & Format(Now, "yyyy/MM/dd HH:mm") & "' "
             mQuery = mQuery & "where vochtype='" & SqlStr(vochtype.Text) & "' and vochno='" & SqlStr(vochno.Text) & "' and brancode=" & Val(brancode.Text) & " "
             mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
             If Len(Trim(mErrMessage)) > 0 Then

@@ -122,11 +122,11 @@ Partial Public Class OESQTUpdt
                             If IsDBNull(da.Rows(0)("unitwidth")) = False Then unitwidth.Text = Val(da.Rows(0)("unitwidth"))
                             If IsDBNull(da.Rows(0)("unitlength")) = False Then unitlength.Text = Val(da.Rows(0)("unitlength"))
 
-                            Dim mpcatecode As String = ""
-                            Dim mbatchrate As Double = 0
+                            Dim mbatchrate As String = ""
+                            Dim msalesprice As Double = 0
                             ' The item's own sale price is the fallback when no customer rate is
                             ' found.
-                            If IsDBNull(da.Rows(0)("saleprice")) = False Then mbatchrate = Val(da.Rows(0)("saleprice"))
+                            If IsDBNull(da.Rows(0)("saleprice")) = False Then msalesprice = Val(da.Rows(0)("saleprice"))
                             ' Customer price: the rate for this item under the price category of
                             ' account corrcode, effective on or before the voucher date. The
                             ' latest row comes first.
@@ -140,11 +140,11 @@ Partial Public Class OESQTUpdt
                             If dp.Rows.Count > 0 Then
                                 ' The customer rate replaces the fallback only when a row exists
                                 ' and its saleprice is not null.
-                                If IsDBNull(dp.Rows(0)("saleprice")) = False Then mbatchrate = Val(dp.Rows(0)("saleprice"))
-                                If IsDBNull(dp.Rows(0)("batchrate")) = False Then mpcatecode = Val(dp.Rows(0)("batchrate"))
+                                If IsDBNull(dp.Rows(0)("saleprice")) = False Then msalesprice = Val(dp.Rows(0)("saleprice"))
+                                If IsDBNull(dp.Rows(0)("batchrate")) = False Then mbatchrate = Val(dp.Rows(0)("batchrate"))
                             End If
 
-                            DataGridView1.CurrentRow.Cells("rate").Value = mbatchrate
+                            DataGridView1.CurrentRow.Cells("rate").Value = msalesprice
                             DataGridView1.CurrentRow.Cells("amount").Value = (Val(DataGridView1.CurrentRow.Cells("qty").Value) * Val(DataGridView1.CurrentRow.Cells("rate").Value))
                             ' Example: amount 1000 and discpct 5 give discamnt 50 and netamnt 950.
                             ' invdisca is also taken from the gross amount, so invdiscp 2 gives
@@ -203,7 +203,6 @@ Partial Public Class OESQTUpdt
                     Dim mqtyc As Decimal = 0
                     Dim mqtym As Decimal = 0
                     Dim mqtyp As Decimal = 0
-                    Dim mmqtyp = calcDiv(mwtpunit, mpacksize)
                     ' Splits qty into whole packs (qtyc) and leftover pieces (qtyp) for the row's
                     ' packing unit. An unlisted unit leaves both at 0. SQM example: qty 10,
                     ' wtpunit 1.44, packsize 8. Then 10/1.44 = 6.944, giving 6 packs, and 0.944*8
@@ -246,31 +245,28 @@ Partial Public Class OESQTUpdt
                     Dim mpkgnunit As String = Trim(DataGridView1.CurrentRow.Cells("pkngunit").Value)
                     Dim mqty As Decimal = 0
                     mqty = Val(DataGridView1.CurrentRow.Cells("QTY").Value)
-                    ' In this case mqtym holds the QTYP (pieces) value, not a pack count.
                     Dim mqtyc As Decimal = Val(DataGridView1.CurrentRow.Cells("QTYC").Value)
-                    Dim mqtym As Decimal = Val(DataGridView1.CurrentRow.Cells("QTYP").Value)
+                    Dim mqtyp As Decimal = Val(DataGridView1.CurrentRow.Cells("QTYP").Value)
                     Dim mpacksize As Decimal = Val(packsize.Text)
                     Dim mwtpunit As Decimal = Val(wtpunit.Text)
-                    Dim mqtyp As Decimal = 0
-                    Dim msetqtyp As Decimal = 0
                     ' Measure of one piece: wtpunit / packsize. Example: 1.44 / 8 = 0.18.
                     Dim mmqtyp = calcDiv(mwtpunit, mpacksize)
                     Select Case UCase(mpkgnunit)
                         Case "SQM"
                             ' SQM example: 6 packs * 1.44 + 8 pieces * 0.18 = 10.08. So going from
                             ' 10 to packs and back does not always return the same qty.
-                            mqty = ((mqtyc * mwtpunit) + (mqtym * mmqtyp))
+                            mqty = ((mqtyc * mwtpunit) + (mqtyp * mmqtyp))
                         Case "PCS"
                             ' Example: qtyc 2, packsize 10 and qtyp 3 give qty 23. An unlisted
                             ' unit leaves qty unchanged.
-                            mqty = Val(mqtyc) * mpacksize
-                            mqty = mqty + mqtym
+                            mqty = mqtyc * mpacksize
+                            mqty = mqty + mqtyp
                         Case "SET"
-                            mqty = Val(mqtyc) * mpacksize
-                            mqty = mqty + mqtym
+                            mqty = mqtyc * mpacksize
+                            mqty = mqty + mqtyp
                         Case "BOX"
-                            mqty = Val(mqtyc) * mpacksize
-                            mqty = mqty + mqtym
+                            mqty = mqtyc * mpacksize
+                            mqty = mqty + mqtyp
                     End Select
                     ' Setting a cell value in code does not raise CellEndEdit, so qtyc and qtyp
                     ' are not recalculated from this new qty.
@@ -286,24 +282,22 @@ Partial Public Class OESQTUpdt
                     ' Same rebuild as the QTYC case: qty is recalculated from the pack and piece
                     ' counts.
                     Dim mqtyc As Decimal = Val(DataGridView1.CurrentRow.Cells("QTYC").Value)
-                    Dim mqtym As Decimal = Val(DataGridView1.CurrentRow.Cells("QTYP").Value)
+                    Dim mqtyp As Decimal = Val(DataGridView1.CurrentRow.Cells("QTYP").Value)
                     Dim mpacksize As Decimal = Val(packsize.Text)
                     Dim mwtpunit As Decimal = Val(wtpunit.Text)
-                    Dim mqtyp As Decimal = 0
-                    Dim msetqtyp As Decimal = 0
                     Dim mmqtyp = calcDiv(mwtpunit, mpacksize)
                     Select Case UCase(mpkgnunit)
                         Case "SQM"
-                            mqty = ((mqtyc * mwtpunit) + (mqtym * mmqtyp))
+                            mqty = ((mqtyc * mwtpunit) + (mqtyp * mmqtyp))
                         Case "PCS"
-                            mqty = Val(mqtyc) * mpacksize
-                            mqty = mqty + mqtym
+                            mqty = mqtyc * mpacksize
+                            mqty = mqty + mqtyp
                         Case "SET"
-                            mqty = Val(mqtyc) * mpacksize
-                            mqty = mqty + mqtym
+                            mqty = mqtyc * mpacksize
+                            mqty = mqty + mqtyp
                         Case "BOX"
-                            mqty = Val(mqtyc) * mpacksize
-                            mqty = mqty + mqtym
+                            mqty = mqtyc * mpacksize
+                            mqty = mqty + mqtyp
                     End Select
                     DataGridView1.CurrentRow.Cells("QTY").Value = mqty
                     DataGridView1.CurrentRow.Cells("amount").Value = (Val(DataGridView1.CurrentRow.Cells("qty").Value) * Val(DataGridView1.CurrentRow.Cells("rate").Value))

@@ -12,7 +12,7 @@ Partial Public Class OESQTUpdt
         End Sub
         Private Sub RefrTotal()
             Dim r As Integer
-            Dim discperc, discper, amtdisc, netamt, subAmount As Double
+            Dim subTotal, invDiscAmount, invDiscPct, rowInvDisc, subAmount As Double
             ' Errors here are skipped line by line, so one bad cell cannot stop the totals from
             ' refreshing.
             On Error Resume Next
@@ -33,12 +33,11 @@ Partial Public Class OESQTUpdt
             ' invdisca is recomputed only when a percentage is given. With invdiscp at 0 it keeps
             ' whatever amount was entered, and the net total uses that amount.
             If Val(invdiscp.Text) <> 0 Then
-                discperc = Val(tamount.Text) - Val(tdiscamnt.Text)
-                discper = 0
+                subTotal = Val(tamount.Text) - Val(tdiscamnt.Text)
                 ' Rounded to whole units; e.g. amount 1000, line discounts 100, invdiscp 5 gives
                 ' invdisca 45.
-                discper = Math.Round(discperc * calcDiv(Val(invdiscp.Text), 100), 0)
-                invdisca.Text = discper
+                invDiscAmount = Math.Round(subTotal * calcDiv(Val(invdiscp.Text), 100), 0)
+                invdisca.Text = invDiscAmount
 
             End If
             tnetamnt.Text = Val(tamount.Text) - Val(tdiscamnt.Text) - Val(invdisca.Text)
@@ -46,31 +45,30 @@ Partial Public Class OESQTUpdt
                 ' Turns the invoice discount amount back into a percentage of the amount after
                 ' line discounts, so a typed amount also spreads across the rows. E.g. 45 on 900
                 ' gives 5.
-                amtdisc = calcDiv(Val(invdisca.Text), Val(tamount.Text) - Val(tdiscamnt.Text)) * 100
+                invDiscPct = calcDiv(Val(invdisca.Text), Val(tamount.Text) - Val(tdiscamnt.Text)) * 100
                 For r = 0 To DataGridView1.Rows.Count - 1
 
-                    DataGridView1.Rows(r).Cells("invdiscp").Value = amtdisc
+                    DataGridView1.Rows(r).Cells("invdiscp").Value = invDiscPct
                     subAmount = Val(DataGridView1.Rows(r).Cells("amount").Value) - Val(DataGridView1.Rows(r).Cells("discamnt").Value)
-                    netamt = 0
 
                     ' Each row gets its share of that percentage, rounded on its own. E.g. rows of
                     ' 540 and 360 at 5% get 27 and 18. Because each row is rounded separately, the
                     ' row shares need not add up exactly to invdisca.
-                    netamt = Math.Round(subAmount * calcDiv(amtdisc, 100), 0)
-                    DataGridView1.Rows(r).Cells("invdisca").Value = netamt
+                    rowInvDisc = Math.Round(subAmount * calcDiv(invDiscPct, 100), 0)
+                    DataGridView1.Rows(r).Cells("invdisca").Value = rowInvDisc
 
                 Next
 
             Else
                 ' With no invoice discount, every row's share is reset to zero.
-                amtdisc = 0
+                invDiscPct = 0
                 For r = 0 To DataGridView1.Rows.Count - 1
 
-                    DataGridView1.Rows(r).Cells("invdiscp").Value = amtdisc
+                    DataGridView1.Rows(r).Cells("invdiscp").Value = invDiscPct
                     subAmount = Val(DataGridView1.Rows(r).Cells("amount").Value) - Val(DataGridView1.Rows(r).Cells("discamnt").Value)
-                    netamt = 0
+                    rowInvDisc = 0
 
-                    DataGridView1.Rows(r).Cells("invdisca").Value = netamt
+                    DataGridView1.Rows(r).Cells("invdisca").Value = rowInvDisc
 
                 Next
 
@@ -253,7 +251,6 @@ Partial Public Class OESQTUpdt
         mQuery = mQuery & "and a.vochtype='" & Replace(vochtype.Text, "'", "''") & "' "
         mQuery = mQuery & "and a.vochno='" & Replace(vochno.Text, "'", "''") & "' "
         '-- for Printing
-        RepDs = New DataTable("RptTable")
         RepDs = getdata(dsnCompType, dsnCompStr, mQuery)
         ' The cursor is restored before the message, because returning here skips the later reset.
         If RepDs.Rows.Count <= 0 Then

@@ -296,11 +296,10 @@ Partial Public Class OESQTUpdt
 
     Private Sub cmdCopy_Click(sender As System.Object, e As System.EventArgs) Handles cmdCopy.Click
         TabControl1.SelectedTab = TabPage1
-        ' For a VariantType, Nothing is 0, so this runs only when not already adding, and Nothing
-        ' + 1 sets AddMode to 1. This routine clears no field itself; only the number is replaced
-        ' with "**NEW**".
-        If AddMode = Nothing Then
-            AddMode = Nothing + 1
+        ' This runs only when not already adding, and sets AddMode to 1. This routine clears no
+        ' field itself; only the number is replaced with "**NEW**".
+        If AddMode = VariantType.Empty Then
+            AddMode = VariantType.Null
             vochno.Text = "**NEW**"
         End If
         ActiForm()
@@ -319,14 +318,12 @@ Partial Public Class OESQTUpdt
             .ShowDialog()
         End With
         If sHelpSele = True Then
-            Dim tbxname As String = ""
-            tbxname = sHelpText
             ' A blank or all-space result is ignored and the current quotation stays loaded.
-            If Len(Trim(tbxname)) <> 0 Then
-                Me.vochno.Text = tbxname
+            If Len(Trim(sHelpText)) <> 0 Then
+                Me.vochno.Text = sHelpText
                 ' AddMode goes back to 0 before InitReco. While it stays there, the cartamnt,
                 ' invdiscp and invdisca handlers skip RefrTotal on every text change.
-                AddMode = Nothing
+                AddMode = VariantType.Empty
                 InitReco()
             End If
         End If

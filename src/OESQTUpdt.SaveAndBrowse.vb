@@ -6,11 +6,7 @@ Partial Public Class OESQTUpdt
     Private Sub cmdsav_Click(sender As Object, e As EventArgs) Handles cmdSav.Click
 
         Dim rs_Acct As DataTable
-        Dim mAccode As String
-        Dim mDebitAmt As Double
         Dim mTranQuery As String
-        Dim minvdate As String
-        Dim mMsgboxResult As VariantType
         Dim iCtr As Integer
 
         mQuery = "Select * from glaccts" & sYearTag & " where brancode=" & Val(brancode.Text) & " and acctcode='" + Replace(corrcode.Text, "'", "''") + "' "
@@ -25,18 +21,18 @@ Partial Public Class OESQTUpdt
         misErrors = VariantType.Empty
 
         If misErrors <= 0 And IsDBNull(vochdate.Value) Then
-            mMsgboxResult = MsgBox("Date not properly entered!", MsgBoxStyle.OkOnly, "WARNING")
+            MsgBox("Date not properly entered!", MsgBoxStyle.OkOnly, "WARNING")
             misErrors = misErrors + 1
         End If
 
         If misErrors <= 0 And DataGridView1.Rows.Count <= 0 Then
-            mMsgboxResult = MsgBox("No Child Transactions exist, save will not process further", MsgBoxStyle.OkOnly, "WARNING")
+            MsgBox("No Child Transactions exist, save will not process further", MsgBoxStyle.OkOnly, "WARNING")
             misErrors = misErrors + 1
 
         End If
 
         If misErrors <= 0 And Len(Trim(corrcode.Text)) <= 0 Then
-            mMsgboxResult = MsgBox("Invalid Party Code, Document cannot be Saved!", MsgBoxStyle.OkOnly, "WARNING")
+            MsgBox("Invalid Party Code, Document cannot be Saved!", MsgBoxStyle.OkOnly, "WARNING")
             misErrors = misErrors + 1
         End If
 
@@ -50,7 +46,6 @@ Partial Public Class OESQTUpdt
         mErrMessage = ""
 
         spercode.Text = sperdesc.SelectedValue
-        minvdate = Format(vochdate.Value, "yyyyMMdd")
 
         txtMessage.Text = ""
         misErrors = VariantType.Empty
@@ -118,8 +113,6 @@ Partial Public Class OESQTUpdt
         End If
 
         mTranQuery = ""
-        mAccode = ""
-        mDebitAmt = 0
 
         'Procees for Insert in ictran
         If Len(Trim(mErrMessage)) <= 0 Then

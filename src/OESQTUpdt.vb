@@ -366,9 +366,8 @@ Partial Public Class OESQTUpdt
 
     Private Sub cmdDel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDel.Click
         TabControl1.SelectedTab = TabPage1
-        Dim vdate As Date, Msg
+        Dim Msg
         If AddMode = VariantType.Empty Then
-            vdate = vochdate.Value
             ' A count above 0 from an earlier failed cancellation stops this one before the
             ' question is asked.
             If misErrors > 0 Then Exit Sub

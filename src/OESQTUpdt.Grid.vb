@@ -35,7 +35,7 @@ Partial Public Class OESQTUpdt
         End If
     End Sub
 
-    Private Sub OEUpdtSLS_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub OESQTUpdt_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         ' Errors from any one assignment are skipped, so the rest of the layout still runs.
         On Error Resume Next
         ' The tab control keeps a 5-pixel margin inside Panel2, and the grid keeps a 10-pixel
@@ -57,7 +57,7 @@ Partial Public Class OESQTUpdt
         With DataGridView1
             ' The line number is the row count plus one, and the new row lands at index Count - 1.
             ' For example, with 3 rows the new line is numbered 4 and sits at index 3.
-            .Rows.Add(New Object() {Val(DataGridView1.Rows.Count.ToString) + 1})
+            .Rows.Add(New Object() {DataGridView1.Rows.Count + 1})
             ' New lines start with the default store, so only the item needs to be entered.
             .Rows(DataGridView1.Rows.Count - 1).Cells("locacode").Value = mlocacode_defa
             .Rows(DataGridView1.Rows.Count - 1).Cells("locadesc").Value = mlocadesc_defa

@@ -1,4 +1,4 @@
-''' <summary>One short test a job of JOBS.md, through the screen as the program joins it.</summary>
+''' <summary>One short test for each job the screen offers, run through the screen as the program joins it.</summary>
 Public Class JobTests
     Inherits ScreenTest
 
